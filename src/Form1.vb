@@ -125,6 +125,10 @@ Public Class Form1
 		dgv_output.SelectionMode = DataGridViewSelectionMode.FullRowSelect
 	End Sub
 
+	Private Async Sub btnGetPrices_Click(sender As Object, e As EventArgs) Handles btnGetPrices.Click
+		DisplayResults(Await Yahoo.Symbols(txt_HKstock.Text.Split(",")).QueryAsync())
+	End Sub
+
 	Private Sub DisplayResultsUS(securities As Object)
 		' Add a blank line between each result.
 		If (lstResults.Items.Count > 0) Then

@@ -6,6 +6,20 @@ Public Class Form1Tests
 		Return form
 	End Function
 
+	Private Shared Sub UseQuotes(ParamArray lines As String())
+		Dim path = IO.Path.GetTempFileName()
+		IO.File.WriteAllLines(path, lines)
+		Environment.SetEnvironmentVariable("QUOTES_FILE", path)
+	End Sub
+
+	Private Shared Function Row(grid As DataGridView, index As Integer) As Object()
+		Return grid.Rows(index).Cells.Cast(Of DataGridViewCell)().Select(Function(c) c.Value).ToArray()
+	End Function
+
+	Private Shared Function Headers(grid As DataGridView) As String()
+		Return grid.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText).ToArray()
+	End Function
+
 	<Fact>
 	Public Sub StartFillsBothBoxesAndSetsUpTheGrid()
 		Using form = Shown()
@@ -16,6 +30,28 @@ Public Class Form1Tests
 						 grid.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name))
 			Assert.False(grid.RowHeadersVisible)
 			Assert.Equal(DataGridViewSelectionMode.FullRowSelect, grid.SelectionMode)
+		End Using
+	End Sub
+
+	<Fact>
+	Public Sub GetHKPricesListsEachQuoteAndAddsADatedRowUnderTheLongNames()
+		UseQuotes("0700.HK,512.5,HKD,1797235200,Tencent Holdings Limited", "0005.HK,98.25,,1797235200,")
+		Dim time = DateTimeOffset.FromUnixTimeSeconds(1797235200).LocalDateTime
+		Dim batch = {$"0700.HK @ 512.5 HKD - {time} - Tencent Holdings Limited", $"0005.HK @ 98.25 (unknown) - {time} - (unknown)"}
+		Dim prices As Object() = {time.ToString("yyyy-MM-dd"), "512.5", "98.25"}
+		Using form = Shown()
+			form.Controls("txt_HKstock").Text = "0700.HK,0005.HK"
+			Dim button = CType(form.Controls("btnGetPrices"), Button)
+			button.PerformClick()
+			button.PerformClick()
+
+			Dim list = CType(form.Controls("lstResults"), ListBox)
+			Assert.Equal(batch.Append("").Concat(batch), list.Items.Cast(Of String)())
+			Assert.Equal(4, list.SelectedIndex)
+			Dim grid = CType(form.Controls("dgv_output"), DataGridView)
+			Assert.Equal({"Date", "Tencent Holdings Limited", "(unknown)", "S3"}, Headers(grid).Take(4))
+			Assert.Equal(prices, Row(grid, 0).Take(3))
+			Assert.Equal(prices, Row(grid, 1).Take(3))
 		End Using
 	End Sub
 
