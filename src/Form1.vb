@@ -129,6 +129,10 @@ Public Class Form1
 		DisplayResults(Await Yahoo.Symbols(txt_HKstock.Text.Split(",")).QueryAsync())
 	End Sub
 
+	Private Async Sub btnGetPricesUS_Click(sender As Object, e As EventArgs) Handles btnGetPricesUS.Click
+		DisplayResultsUS(Await Yahoo.Symbols(txt_USstock.Text.Split(",")).QueryAsync())
+	End Sub
+
 	Private Sub DisplayResultsUS(securities As Object)
 		' Add a blank line between each result.
 		If (lstResults.Items.Count > 0) Then

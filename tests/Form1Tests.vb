@@ -55,4 +55,20 @@ Public Class Form1Tests
 		End Using
 	End Sub
 
+	<Fact>
+	Public Sub GetPricesUSListsEachQuoteAndAddsADatedRowOfSevenPrices()
+		Dim symbols = {"GOOG", "AAPL", "9988.HK", "MSFT", "AMZN", "TSLA", "NVDA"}
+		UseQuotes(symbols.Select(Function(s, i) $"{s},{i + 1}.5,USD,1797022800,Name {s}").ToArray())
+		Dim time = DateTimeOffset.FromUnixTimeSeconds(1797022800).LocalDateTime
+		Using form = Shown()
+			CType(form.Controls("btnGetPricesUS"), Button).PerformClick()
+
+			Assert.Equal(symbols.Select(Function(s, i) $"{s} @ {i + 1}.5 USD - {time} - Name {s}"),
+						 CType(form.Controls("lstResults"), ListBox).Items.Cast(Of String)())
+			Dim grid = CType(form.Controls("dgv_output"), DataGridView)
+			Assert.Equal({"Date", "GOOG", "AAPL", "9988.HK", "S4"}, Headers(grid).Take(5))
+			Assert.Equal({time.ToString("yyyy-MM-dd"), "1.5", "2.5", "3.5", "4.5", "5.5", "6.5", "7.5"}, Row(grid, 0).Take(8))
+		End Using
+	End Sub
+
 End Class
