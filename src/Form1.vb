@@ -55,7 +55,7 @@ Public Class Form1
 
 
 		dgv_output.Columns(0).HeaderText = "Date"
-		For i As Integer = 0 To stockName.Count - 1
+		For i As Integer = 0 To Math.Min(stockName.Count, dgv_output.Columns.Count) - 1
 			dgv_output.Columns(i).HeaderText = stockName.Item(i).ToString()
 		Next
 
@@ -65,10 +65,11 @@ Public Class Form1
 		' five cells get values here; the price cells are filled below.
 		rowIndex = dgv_output.Rows.Add(SD_RegularMarketTime, "", "", "", "")
 
-		For i As Integer = 0 To exRate.Count - 1
+		For i As Integer = 0 To Math.Min(exRate.Count, dgv_output.Columns.Count - 1) - 1
 
 			' Price i goes into column "S" & (i + 1), so the first price lands in S1 and the
-			' header set from stockName(i + 1) matches it. Form1_Load creates only S1 to S19.
+			' header set from stockName(i + 1) matches it. Form1_Load creates only S1 to S19, so
+			' prices past the nineteenth are listed but left out of the grid.
 			dgv_output.Rows(rowIndex).Cells("S" & i + 1).Value = exRate.Item(i).ToString()
 
 		Next
@@ -139,6 +140,7 @@ Public Class Form1
 			lstResults.Items.Add(String.Empty)
 		End If
 		Dim exRate As List(Of Double) = New List(Of Double)
+		Dim symbols As List(Of String) = New List(Of String)
 
 		Dim SD_Symbol As String
 		Dim SD_LongName As String
@@ -171,29 +173,30 @@ Public Class Form1
 			SD_RegularMarketTime = timeStamp.ToString("yyyy-MM-dd")
 
 			exRate.Add(SD_RegularMarketPrice)
+			symbols.Add(SD_Symbol)
 			Continue For
 
 		Next
 
 
 		dgv_output.Columns(0).HeaderText = "Date"
-		dgv_output.Columns(1).HeaderText = "GOOG"
-		dgv_output.Columns(2).HeaderText = "AAPL"
-		dgv_output.Columns(3).HeaderText = "9988.HK"
+		If symbols.Count > 0 Then dgv_output.Columns(1).HeaderText = symbols.Item(0)
+		If symbols.Count > 1 Then dgv_output.Columns(2).HeaderText = symbols.Item(1)
+		If symbols.Count > 2 Then dgv_output.Columns(3).HeaderText = symbols.Item(2)
 
 		Dim rowIndex As Integer
 
 		rowIndex = dgv_output.Rows.Add(SD_RegularMarketTime, "", "", "", "")
 
 
-		' This needs at least seven prices in exRate, in the order securities.Values returns them.
-		dgv_output.Rows(rowIndex).Cells("S1").Value = exRate.Item(0).ToString()
-		dgv_output.Rows(rowIndex).Cells("S2").Value = exRate.Item(1).ToString()
-		dgv_output.Rows(rowIndex).Cells("S3").Value = exRate.Item(2).ToString()
-		dgv_output.Rows(rowIndex).Cells("S4").Value = exRate.Item(3).ToString()
-		dgv_output.Rows(rowIndex).Cells("S5").Value = exRate.Item(4).ToString()
-		dgv_output.Rows(rowIndex).Cells("S6").Value = exRate.Item(5).ToString()
-		dgv_output.Rows(rowIndex).Cells("S7").Value = exRate.Item(6).ToString()
+		' Up to seven prices go into S1 to S7, in the order securities.Values returns them.
+		If exRate.Count > 0 Then dgv_output.Rows(rowIndex).Cells("S1").Value = exRate.Item(0).ToString()
+		If exRate.Count > 1 Then dgv_output.Rows(rowIndex).Cells("S2").Value = exRate.Item(1).ToString()
+		If exRate.Count > 2 Then dgv_output.Rows(rowIndex).Cells("S3").Value = exRate.Item(2).ToString()
+		If exRate.Count > 3 Then dgv_output.Rows(rowIndex).Cells("S4").Value = exRate.Item(3).ToString()
+		If exRate.Count > 4 Then dgv_output.Rows(rowIndex).Cells("S5").Value = exRate.Item(4).ToString()
+		If exRate.Count > 5 Then dgv_output.Rows(rowIndex).Cells("S6").Value = exRate.Item(5).ToString()
+		If exRate.Count > 6 Then dgv_output.Rows(rowIndex).Cells("S7").Value = exRate.Item(6).ToString()
 
 		lstResults.SelectedIndex = lstResults.Items.Count - 1
 

@@ -68,6 +68,13 @@ Public Class Form1Tests
 			Dim grid = CType(form.Controls("dgv_output"), DataGridView)
 			Assert.Equal({"Date", "GOOG", "AAPL", "9988.HK", "S4"}, Headers(grid).Take(5))
 			Assert.Equal({time.ToString("yyyy-MM-dd"), "1.5", "2.5", "3.5", "4.5", "5.5", "6.5", "7.5"}, Row(grid, 0).Take(8))
+
+			' Fewer than seven, and not the shipped symbols: the headers name them and the row takes their prices.
+			form.Controls("txt_USstock").Text = "MSFT,NVDA"
+			CType(form.Controls("btnGetPricesUS"), Button).PerformClick()
+			Assert.Equal(9, CType(form.Controls("lstResults"), ListBox).SelectedIndex)
+			Assert.Equal({"Date", "MSFT", "NVDA"}, Headers(grid).Take(3))
+			Assert.Equal({time.ToString("yyyy-MM-dd"), "4.5", "7.5", ""}, Row(grid, 1).Take(4))
 		End Using
 	End Sub
 
