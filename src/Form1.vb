@@ -16,7 +16,6 @@ Public Class Form1
 		' "Date" takes slot 0 so that stockName(i) lines up with grid column i.
 		stockName.Add("Date")
 
-		Dim SD_Symbol As String
 		Dim SD_LongName As String
 		Dim SD_RegularMarketPrice As String
 		Dim SD_RegularMarketTime As String
@@ -42,15 +41,12 @@ Public Class Form1
 			Dim timeStamp = UnixTimeStampToDateTime(security.RegularMarketTime)
 
 			lstResults.Items.Add(String.Format("{0} @ {1} {2} - {3} - {4}", security.Symbol, security.RegularMarketPrice, sCurrency, timeStamp, sLongName))
-			SD_Symbol = security.Symbol
 			SD_LongName = sLongName
 			SD_RegularMarketPrice = security.RegularMarketPrice
 			SD_RegularMarketTime = timeStamp.ToString("yyyy-MM-dd")
 
 			exRate.Add(SD_RegularMarketPrice)
 			stockName.Add(SD_LongName)
-
-			Continue For
 		Next
 
 
@@ -143,7 +139,6 @@ Public Class Form1
 		Dim symbols As List(Of String) = New List(Of String)
 
 		Dim SD_Symbol As String
-		Dim SD_LongName As String
 		Dim SD_RegularMarketPrice As String
 		Dim SD_RegularMarketTime As String
 
@@ -168,13 +163,11 @@ Public Class Form1
 
 			lstResults.Items.Add(String.Format("{0} @ {1} {2} - {3} - {4}", security.Symbol, security.RegularMarketPrice, sCurrency, timeStamp, sLongName))
 			SD_Symbol = security.Symbol
-			SD_LongName = sLongName
 			SD_RegularMarketPrice = security.RegularMarketPrice
 			SD_RegularMarketTime = timeStamp.ToString("yyyy-MM-dd")
 
 			exRate.Add(SD_RegularMarketPrice)
 			symbols.Add(SD_Symbol)
-			Continue For
 
 		Next
 
