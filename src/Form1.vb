@@ -17,7 +17,6 @@ Public Class Form1
 		stockName.Add("Date")
 
 		Dim SD_LongName As String
-		Dim SD_RegularMarketPrice As String
 		Dim SD_RegularMarketTime As String
 
 		' Display the data returned
@@ -42,10 +41,9 @@ Public Class Form1
 
 			lstResults.Items.Add(String.Format("{0} @ {1} {2} - {3} - {4}", security.Symbol, security.RegularMarketPrice, sCurrency, timeStamp, sLongName))
 			SD_LongName = sLongName
-			SD_RegularMarketPrice = security.RegularMarketPrice
 			SD_RegularMarketTime = timeStamp.ToString("yyyy-MM-dd")
 
-			exRate.Add(SD_RegularMarketPrice)
+			exRate.Add(security.RegularMarketPrice)
 			stockName.Add(SD_LongName)
 		Next
 
@@ -139,7 +137,6 @@ Public Class Form1
 		Dim symbols As List(Of String) = New List(Of String)
 
 		Dim SD_Symbol As String
-		Dim SD_RegularMarketPrice As String
 		Dim SD_RegularMarketTime As String
 
 		' Display the data returned
@@ -163,10 +160,9 @@ Public Class Form1
 
 			lstResults.Items.Add(String.Format("{0} @ {1} {2} - {3} - {4}", security.Symbol, security.RegularMarketPrice, sCurrency, timeStamp, sLongName))
 			SD_Symbol = security.Symbol
-			SD_RegularMarketPrice = security.RegularMarketPrice
 			SD_RegularMarketTime = timeStamp.ToString("yyyy-MM-dd")
 
-			exRate.Add(SD_RegularMarketPrice)
+			exRate.Add(security.RegularMarketPrice)
 			symbols.Add(SD_Symbol)
 
 		Next
