@@ -50,7 +50,7 @@ Public Class Form1
 
 		dgv_output.Columns(0).HeaderText = "Date"
 		For i As Integer = 0 To Math.Min(stockName.Count, dgv_output.Columns.Count) - 1
-			dgv_output.Columns(i).HeaderText = stockName.Item(i).ToString()
+			dgv_output.Columns(i).HeaderText = stockName.Item(i)
 		Next
 
 		Dim rowIndex As Integer
