@@ -11,7 +11,7 @@ Public Class Form1
 		If (lstResults.Items.Count > 0) Then
 			lstResults.Items.Add(String.Empty)
 		End If
-		Dim exRate As List(Of Double) = New List(Of Double)
+		Dim prices As List(Of Double) = New List(Of Double)
 		Dim stockName As List(Of String) = New List(Of String)
 		' "Date" takes slot 0 so that stockName(i) lines up with grid column i.
 		stockName.Add("Date")
@@ -43,7 +43,7 @@ Public Class Form1
 			SD_LongName = sLongName
 			SD_RegularMarketTime = timeStamp.ToString("yyyy-MM-dd")
 
-			exRate.Add(security.RegularMarketPrice)
+			prices.Add(security.RegularMarketPrice)
 			stockName.Add(SD_LongName)
 		Next
 
@@ -59,12 +59,12 @@ Public Class Form1
 		' five cells get values here; the price cells are filled below.
 		rowIndex = dgv_output.Rows.Add(SD_RegularMarketTime, "", "", "", "")
 
-		For i As Integer = 0 To Math.Min(exRate.Count, dgv_output.Columns.Count - 1) - 1
+		For i As Integer = 0 To Math.Min(prices.Count, dgv_output.Columns.Count - 1) - 1
 
 			' Price i goes into column "S" & (i + 1), so the first price lands in S1 and the
 			' header set from stockName(i + 1) matches it. Form1_Load creates only S1 to S19, so
 			' prices past the nineteenth are listed but left out of the grid.
-			dgv_output.Rows(rowIndex).Cells("S" & i + 1).Value = exRate.Item(i).ToString()
+			dgv_output.Rows(rowIndex).Cells("S" & i + 1).Value = prices.Item(i).ToString()
 
 		Next
 
@@ -133,7 +133,7 @@ Public Class Form1
 		If (lstResults.Items.Count > 0) Then
 			lstResults.Items.Add(String.Empty)
 		End If
-		Dim exRate As List(Of Double) = New List(Of Double)
+		Dim prices As List(Of Double) = New List(Of Double)
 		Dim symbols As List(Of String) = New List(Of String)
 
 		Dim SD_Symbol As String
@@ -162,7 +162,7 @@ Public Class Form1
 			SD_Symbol = security.Symbol
 			SD_RegularMarketTime = timeStamp.ToString("yyyy-MM-dd")
 
-			exRate.Add(security.RegularMarketPrice)
+			prices.Add(security.RegularMarketPrice)
 			symbols.Add(SD_Symbol)
 
 		Next
@@ -179,13 +179,13 @@ Public Class Form1
 
 
 		' Up to seven prices go into S1 to S7, in the order securities.Values returns them.
-		If exRate.Count > 0 Then dgv_output.Rows(rowIndex).Cells("S1").Value = exRate.Item(0).ToString()
-		If exRate.Count > 1 Then dgv_output.Rows(rowIndex).Cells("S2").Value = exRate.Item(1).ToString()
-		If exRate.Count > 2 Then dgv_output.Rows(rowIndex).Cells("S3").Value = exRate.Item(2).ToString()
-		If exRate.Count > 3 Then dgv_output.Rows(rowIndex).Cells("S4").Value = exRate.Item(3).ToString()
-		If exRate.Count > 4 Then dgv_output.Rows(rowIndex).Cells("S5").Value = exRate.Item(4).ToString()
-		If exRate.Count > 5 Then dgv_output.Rows(rowIndex).Cells("S6").Value = exRate.Item(5).ToString()
-		If exRate.Count > 6 Then dgv_output.Rows(rowIndex).Cells("S7").Value = exRate.Item(6).ToString()
+		If prices.Count > 0 Then dgv_output.Rows(rowIndex).Cells("S1").Value = prices.Item(0).ToString()
+		If prices.Count > 1 Then dgv_output.Rows(rowIndex).Cells("S2").Value = prices.Item(1).ToString()
+		If prices.Count > 2 Then dgv_output.Rows(rowIndex).Cells("S3").Value = prices.Item(2).ToString()
+		If prices.Count > 3 Then dgv_output.Rows(rowIndex).Cells("S4").Value = prices.Item(3).ToString()
+		If prices.Count > 4 Then dgv_output.Rows(rowIndex).Cells("S5").Value = prices.Item(4).ToString()
+		If prices.Count > 5 Then dgv_output.Rows(rowIndex).Cells("S6").Value = prices.Item(5).ToString()
+		If prices.Count > 6 Then dgv_output.Rows(rowIndex).Cells("S7").Value = prices.Item(6).ToString()
 
 		lstResults.SelectedIndex = lstResults.Items.Count - 1
 
